@@ -71,12 +71,12 @@ Public Class Form1
 		strbuf = InputBox("エッジの立上り、立下りを入力してください" + vbCrLf + "ビットイメージ(HEX)", "EdgeSet", "0")
 		' An empty entry, as from Cancel, leaves the setting unchanged.
 		If strbuf.Length > 0 Then
-			dat = CInt(strbuf)
+			dat = CInt("&H" & strbuf)
 			' Sixteen bits, one for each input channel.
 			If dat >= 0 And dat <= &HFFFF Then
 				strbuf = InputBox("エッジの検出タイミングを入力してください" + vbCrLf + "00～FF  [設定値 + 1]mS", "EdgeSet", "0")
 				If strbuf.Length > 0 Then
-					tm = CInt(strbuf)
+					tm = CInt("&H" & strbuf)
 					' The period is the value plus 1 ms. For example, 0 gives 1 ms and FF gives
 					' 256 ms.
 					If tm >= 0 And tm <= &HFF Then
